@@ -79,7 +79,7 @@ Public Class RegistryKeys
                 'For Dword registry values, used RegistryValueKind.DWord
                 appkey.SetValue("AllowSubFolders", 1, RegistryValueKind.DWord)
                 ' Written as text, so the date is formatted with the current culture.
-                appkey.SetValue("Date", Now.Date(), RegistryValueKind.String)
+                appkey.SetValue("Date", Now.Date().ToString(), RegistryValueKind.String)
                 appkey.SetValue("Description", "Added by SOLTEZO App", RegistryValueKind.String)
                 appkey.SetValue("Path", tempPathStr.ToString, RegistryValueKind.String)
                 chkMSA2010.Checked = True
@@ -142,7 +142,7 @@ Public Class RegistryKeys
 
                 'For Dword registry values, used RegistryValueKind.DWord
                 appkey.SetValue("AllowSubFolders", 1, RegistryValueKind.DWord)
-                appkey.SetValue("Date", Now.Date(), RegistryValueKind.String)
+                appkey.SetValue("Date", Now.Date().ToString(), RegistryValueKind.String)
                 appkey.SetValue("Description", "Added by SOLTEZO App", RegistryValueKind.String)
                 appkey.SetValue("Path", tempPathStr.ToString, RegistryValueKind.String)
                 chkMSA2013.Checked = True
@@ -205,7 +205,7 @@ Public Class RegistryKeys
 
                 'For Dword registry values, used RegistryValueKind.DWord
                 appkey.SetValue("AllowSubFolders", 1, RegistryValueKind.DWord)
-                appkey.SetValue("Date", Now.Date(), RegistryValueKind.String)
+                appkey.SetValue("Date", Now.Date().ToString(), RegistryValueKind.String)
                 appkey.SetValue("Description", "Added by SOLTEZO App", RegistryValueKind.String)
                 appkey.SetValue("Path", tempPathStr.ToString, RegistryValueKind.String)
                 chkMSA2016.Checked = True

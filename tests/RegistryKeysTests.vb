@@ -6,6 +6,7 @@ Imports Xunit
 Public Class RegistryKeysTests
 
     Private Const OfficeKey As String = "SOFTWARE\Microsoft\Office"
+    ' Written as the form writes it, trailing backslash included: Mono caches a key by the path text.
     Private Const BrowserKey As String = "SOFTWARE\WOW6432Node\Microsoft\Internet Explorer\Main\FeatureControl\FEATURE_BROWSER_EMULATION\"
 
     Private Shared Function StartForm() As RegistryKeys
@@ -33,7 +34,7 @@ Public Class RegistryKeysTests
             For Each version In {"14.0", "15.0", "16.0"}
                 Dim key = Registry.CurrentUser.OpenSubKey(Locations(version) & "Location0")
                 Assert.Equal(Application.StartupPath, key.GetValue("Path"))
-                Assert.Equal(1, key.GetValue("AllowSubFolders"))
+                Assert.Equal(1, CInt(key.GetValue("AllowSubFolders")))
                 Assert.Equal("Added by SOLTEZO App", key.GetValue("Description"))
                 Assert.Equal(Now.Date().ToString(), key.GetValue("Date"))
             Next

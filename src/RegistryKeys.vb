@@ -33,11 +33,13 @@ Public Class RegistryKeys
                 ' Counts every subkey whatever its name, so after the loop with no match it equals
                 ' subkeys.Length.
                 NumberOfTimesRC = NumberOfTimesRC + 1
+                RegistryValue = ""
                 RegKeyName = Registry.CurrentUser.OpenSubKey(RegistryPath.ToString & subkey.ToString, True)
 
                 If Not RegKeyName Is Nothing Then
 
                     Dim testvalue As Object = RegKeyName.GetValue("Path")
+                    RegKeyName.Close()
 
                     If Not testvalue Is Nothing Then
                         RegistryValue = TryCast(testvalue, String)
@@ -70,10 +72,17 @@ Public Class RegistryKeys
             Try
                 'After obtaining "NumberOfTimesRC", add a new key to the registry
                 Dim newkey As String = RegistryPath.ToString & "Location" & NumberOfTimesRC.ToString
-                ' The suffix is the count of subkeys scanned. For example, three existing subkeys
-                ' with no match give "Location3". CreateSubKey returns the existing key when that
-                ' name is taken, and the SetValue calls then replace its values.
-                appkey = Registry.CurrentUser.CreateSubKey(newkey)
+                ' The suffix starts at the count of subkeys scanned. For example, three existing
+                ' subkeys with no match give "Location3". Where a gap in the numbering leaves that
+                ' name taken, the suffix steps on to the next free one, so no location is overwritten.
+                RegKeyName = Registry.CurrentUser.OpenSubKey(newkey)
+                Do Until RegKeyName Is Nothing
+                    RegKeyName.Close()
+                    NumberOfTimesRC = NumberOfTimesRC + 1
+                    newkey = RegistryPath.ToString & "Location" & NumberOfTimesRC.ToString
+                    RegKeyName = Registry.CurrentUser.OpenSubKey(newkey)
+                Loop
+                Registry.CurrentUser.CreateSubKey(newkey).Close()
                 appkey = Registry.CurrentUser.OpenSubKey(newkey, True)
 
                 'For Dword registry values, used RegistryValueKind.DWord
@@ -82,6 +91,7 @@ Public Class RegistryKeys
                 appkey.SetValue("Date", Now.Date().ToString(), RegistryValueKind.String)
                 appkey.SetValue("Description", "Added by SOLTEZO App", RegistryValueKind.String)
                 appkey.SetValue("Path", tempPathStr.ToString, RegistryValueKind.String)
+                appkey.Close()
                 chkMSA2010.Checked = True
             Catch ex As Exception
                 chkMSA2010.Checked = False
@@ -103,11 +113,13 @@ Public Class RegistryKeys
             Dim subkeys() As String = appkey.GetSubKeyNames
             For Each subkey As String In subkeys
                 NumberOfTimesRC = NumberOfTimesRC + 1
+                RegistryValue = ""
                 RegKeyName = Registry.CurrentUser.OpenSubKey(RegistryPath.ToString & subkey.ToString, True)
 
                 If Not RegKeyName Is Nothing Then
 
                     Dim testvalue As Object = RegKeyName.GetValue("Path")
+                    RegKeyName.Close()
 
                     If Not testvalue Is Nothing Then
                         RegistryValue = TryCast(testvalue, String)
@@ -137,7 +149,14 @@ Public Class RegistryKeys
             Try
                 'After obtaining "NumberOfTimesRC", add a new key to the registry
                 Dim newkey As String = RegistryPath.ToString & "Location" & NumberOfTimesRC.ToString
-                appkey = Registry.CurrentUser.CreateSubKey(newkey)
+                RegKeyName = Registry.CurrentUser.OpenSubKey(newkey)
+                Do Until RegKeyName Is Nothing
+                    RegKeyName.Close()
+                    NumberOfTimesRC = NumberOfTimesRC + 1
+                    newkey = RegistryPath.ToString & "Location" & NumberOfTimesRC.ToString
+                    RegKeyName = Registry.CurrentUser.OpenSubKey(newkey)
+                Loop
+                Registry.CurrentUser.CreateSubKey(newkey).Close()
                 appkey = Registry.CurrentUser.OpenSubKey(newkey, True)
 
                 'For Dword registry values, used RegistryValueKind.DWord
@@ -145,6 +164,7 @@ Public Class RegistryKeys
                 appkey.SetValue("Date", Now.Date().ToString(), RegistryValueKind.String)
                 appkey.SetValue("Description", "Added by SOLTEZO App", RegistryValueKind.String)
                 appkey.SetValue("Path", tempPathStr.ToString, RegistryValueKind.String)
+                appkey.Close()
                 chkMSA2013.Checked = True
             Catch ex As Exception
                 chkMSA2013.Checked = False
@@ -166,11 +186,13 @@ Public Class RegistryKeys
             Dim subkeys() As String = appkey.GetSubKeyNames
             For Each subkey As String In subkeys
                 NumberOfTimesRC = NumberOfTimesRC + 1
+                RegistryValue = ""
                 RegKeyName = Registry.CurrentUser.OpenSubKey(RegistryPath.ToString & subkey.ToString, True)
 
                 If Not RegKeyName Is Nothing Then
 
                     Dim testvalue As Object = RegKeyName.GetValue("Path")
+                    RegKeyName.Close()
 
                     If Not testvalue Is Nothing Then
                         RegistryValue = TryCast(testvalue, String)
@@ -200,7 +222,14 @@ Public Class RegistryKeys
             Try
                 'After obtaining "NumberOfTimesRC", add a new key to the registry
                 Dim newkey As String = RegistryPath.ToString & "Location" & NumberOfTimesRC.ToString
-                appkey = Registry.CurrentUser.CreateSubKey(newkey)
+                RegKeyName = Registry.CurrentUser.OpenSubKey(newkey)
+                Do Until RegKeyName Is Nothing
+                    RegKeyName.Close()
+                    NumberOfTimesRC = NumberOfTimesRC + 1
+                    newkey = RegistryPath.ToString & "Location" & NumberOfTimesRC.ToString
+                    RegKeyName = Registry.CurrentUser.OpenSubKey(newkey)
+                Loop
+                Registry.CurrentUser.CreateSubKey(newkey).Close()
                 appkey = Registry.CurrentUser.OpenSubKey(newkey, True)
 
                 'For Dword registry values, used RegistryValueKind.DWord
@@ -208,6 +237,7 @@ Public Class RegistryKeys
                 appkey.SetValue("Date", Now.Date().ToString(), RegistryValueKind.String)
                 appkey.SetValue("Description", "Added by SOLTEZO App", RegistryValueKind.String)
                 appkey.SetValue("Path", tempPathStr.ToString, RegistryValueKind.String)
+                appkey.Close()
                 chkMSA2016.Checked = True
             Catch ex As Exception
                 chkMSA2016.Checked = False

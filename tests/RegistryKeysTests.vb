@@ -61,6 +61,22 @@ Public Class RegistryKeysTests
     End Sub
 
     <Fact>
+    Public Sub GapInLocationNumbersKeepsTheLocationThatHasTheCountAsName()
+        Registry.CurrentUser.DeleteSubKeyTree(OfficeKey, False)
+        For Each version In {"14.0", "15.0", "16.0"}
+            Registry.CurrentUser.CreateSubKey(Locations(version) & "Location0").SetValue("Path", "/other/a")
+            Registry.CurrentUser.CreateSubKey(Locations(version) & "Location2").SetValue("Path", "/other/c")
+        Next
+        Using form = StartForm()
+            For Each version In {"14.0", "15.0", "16.0"}
+                Dim key = Registry.CurrentUser.OpenSubKey(Locations(version))
+                Assert.Equal("/other/c", key.OpenSubKey("Location2").GetValue("Path"))
+                Assert.Single(key.GetSubKeyNames(), Function(name) Application.StartupPath.Equals(key.OpenSubKey(name).GetValue("Path")))
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub BrowserEmulationValueIsAddedOnlyToAnExistingKeyWithoutIt()
         Try
             Using form = StartForm()

@@ -71,17 +71,9 @@ Public Class RegistryKeys
         If NewKeyCreated = False Then
             Try
                 'After obtaining "NumberOfTimesRC", add a new key to the registry
-                Dim newkey As String = RegistryPath.ToString & "Location" & NumberOfTimesRC.ToString
+                Dim newkey As String = FreeLocationKey(RegistryPath.ToString, NumberOfTimesRC)
                 ' The suffix starts at the count of subkeys scanned. For example, three existing
-                ' subkeys with no match give "Location3". Where a gap in the numbering leaves that
-                ' name taken, the suffix steps on to the next free one, so no location is overwritten.
-                RegKeyName = Registry.CurrentUser.OpenSubKey(newkey)
-                Do Until RegKeyName Is Nothing
-                    RegKeyName.Close()
-                    NumberOfTimesRC = NumberOfTimesRC + 1
-                    newkey = RegistryPath.ToString & "Location" & NumberOfTimesRC.ToString
-                    RegKeyName = Registry.CurrentUser.OpenSubKey(newkey)
-                Loop
+                ' subkeys with no match give "Location3".
                 Registry.CurrentUser.CreateSubKey(newkey).Close()
                 appkey = Registry.CurrentUser.OpenSubKey(newkey, True)
 
@@ -148,14 +140,7 @@ Public Class RegistryKeys
         If NewKeyCreated = False Then
             Try
                 'After obtaining "NumberOfTimesRC", add a new key to the registry
-                Dim newkey As String = RegistryPath.ToString & "Location" & NumberOfTimesRC.ToString
-                RegKeyName = Registry.CurrentUser.OpenSubKey(newkey)
-                Do Until RegKeyName Is Nothing
-                    RegKeyName.Close()
-                    NumberOfTimesRC = NumberOfTimesRC + 1
-                    newkey = RegistryPath.ToString & "Location" & NumberOfTimesRC.ToString
-                    RegKeyName = Registry.CurrentUser.OpenSubKey(newkey)
-                Loop
+                Dim newkey As String = FreeLocationKey(RegistryPath.ToString, NumberOfTimesRC)
                 Registry.CurrentUser.CreateSubKey(newkey).Close()
                 appkey = Registry.CurrentUser.OpenSubKey(newkey, True)
 
@@ -221,14 +206,7 @@ Public Class RegistryKeys
         If NewKeyCreated = False Then
             Try
                 'After obtaining "NumberOfTimesRC", add a new key to the registry
-                Dim newkey As String = RegistryPath.ToString & "Location" & NumberOfTimesRC.ToString
-                RegKeyName = Registry.CurrentUser.OpenSubKey(newkey)
-                Do Until RegKeyName Is Nothing
-                    RegKeyName.Close()
-                    NumberOfTimesRC = NumberOfTimesRC + 1
-                    newkey = RegistryPath.ToString & "Location" & NumberOfTimesRC.ToString
-                    RegKeyName = Registry.CurrentUser.OpenSubKey(newkey)
-                Loop
+                Dim newkey As String = FreeLocationKey(RegistryPath.ToString, NumberOfTimesRC)
                 Registry.CurrentUser.CreateSubKey(newkey).Close()
                 appkey = Registry.CurrentUser.OpenSubKey(newkey, True)
 
@@ -285,6 +263,21 @@ Public Class RegistryKeys
 
 
     End Sub
+    ''' <summary>
+    ''' Returns RegistryPath &amp; "Location" &amp; the first number from Number on whose key is not there
+    ''' yet, so a gap in the numbering never leads to overwriting an existing location.
+    ''' </summary>
+    Private Function FreeLocationKey(ByVal RegistryPath As String, ByVal Number As Long) As String
+        Dim newkey As String = RegistryPath & "Location" & Number.ToString
+        Dim takenKey As RegistryKey = Registry.CurrentUser.OpenSubKey(newkey)
+        Do Until takenKey Is Nothing
+            takenKey.Close()
+            Number = Number + 1
+            newkey = RegistryPath & "Location" & Number.ToString
+            takenKey = Registry.CurrentUser.OpenSubKey(newkey)
+        Loop
+        Return newkey
+    End Function
     ''' <summary>
     ''' Walks subkeys depth first and handles this key's values after its children. Any exception
     ''' ends the walk of that key without a message.

@@ -7,7 +7,7 @@ Public Class RegistryKeys
     ''' </summary>
     Private Sub RegistryKeys_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        Dim tempPathStr As String = Application.StartupPath.ToString
+        Dim tempPathStr As String = Application.StartupPath
         Dim RegistryValue As String = ""
         Dim NumberOfTimesRC As Long = 0
         Dim RegistryPath As String = ""
@@ -21,7 +21,7 @@ Public Class RegistryKeys
         ' Returns Nothing when this Office version has no Trusted Locations key. GetSubKeyNames
         ' then throws inside the Try, and the catch leads to creating Location0 with its whole
         ' parent path.
-        Dim appkey As RegistryKey = Registry.CurrentUser.OpenSubKey(RegistryPath.ToString, True)
+        Dim appkey As RegistryKey = Registry.CurrentUser.OpenSubKey(RegistryPath, True)
         Dim RegKeyName As RegistryKey
         Try
 
@@ -34,7 +34,7 @@ Public Class RegistryKeys
                 ' subkeys.Length.
                 NumberOfTimesRC = NumberOfTimesRC + 1
                 RegistryValue = ""
-                RegKeyName = Registry.CurrentUser.OpenSubKey(RegistryPath.ToString & subkey.ToString, True)
+                RegKeyName = Registry.CurrentUser.OpenSubKey(RegistryPath & subkey, True)
 
                 If Not RegKeyName Is Nothing Then
 
@@ -71,7 +71,7 @@ Public Class RegistryKeys
         If NewKeyCreated = False Then
             Try
                 'After obtaining "NumberOfTimesRC", add a new key to the registry
-                Dim newkey As String = FreeLocationKey(RegistryPath.ToString, NumberOfTimesRC)
+                Dim newkey As String = FreeLocationKey(RegistryPath, NumberOfTimesRC)
                 ' The suffix starts at the count of subkeys scanned. For example, three existing
                 ' subkeys with no match give "Location3".
                 Registry.CurrentUser.CreateSubKey(newkey).Close()
@@ -82,7 +82,7 @@ Public Class RegistryKeys
                 ' Written as text, so the date is formatted with the current culture.
                 appkey.SetValue("Date", Now.Date().ToString(), RegistryValueKind.String)
                 appkey.SetValue("Description", "Added by SOLTEZO App", RegistryValueKind.String)
-                appkey.SetValue("Path", tempPathStr.ToString, RegistryValueKind.String)
+                appkey.SetValue("Path", tempPathStr, RegistryValueKind.String)
                 appkey.Close()
                 chkMSA2010.Checked = True
             Catch ex As Exception
@@ -95,7 +95,7 @@ Public Class RegistryKeys
         NumberOfTimesRC = 0
         NewKeyCreated = False
 
-        appkey = Registry.CurrentUser.OpenSubKey(RegistryPath.ToString, True)
+        appkey = Registry.CurrentUser.OpenSubKey(RegistryPath, True)
 
         Try
 
@@ -106,7 +106,7 @@ Public Class RegistryKeys
             For Each subkey As String In subkeys
                 NumberOfTimesRC = NumberOfTimesRC + 1
                 RegistryValue = ""
-                RegKeyName = Registry.CurrentUser.OpenSubKey(RegistryPath.ToString & subkey.ToString, True)
+                RegKeyName = Registry.CurrentUser.OpenSubKey(RegistryPath & subkey, True)
 
                 If Not RegKeyName Is Nothing Then
 
@@ -140,7 +140,7 @@ Public Class RegistryKeys
         If NewKeyCreated = False Then
             Try
                 'After obtaining "NumberOfTimesRC", add a new key to the registry
-                Dim newkey As String = FreeLocationKey(RegistryPath.ToString, NumberOfTimesRC)
+                Dim newkey As String = FreeLocationKey(RegistryPath, NumberOfTimesRC)
                 Registry.CurrentUser.CreateSubKey(newkey).Close()
                 appkey = Registry.CurrentUser.OpenSubKey(newkey, True)
 
@@ -148,7 +148,7 @@ Public Class RegistryKeys
                 appkey.SetValue("AllowSubFolders", 1, RegistryValueKind.DWord)
                 appkey.SetValue("Date", Now.Date().ToString(), RegistryValueKind.String)
                 appkey.SetValue("Description", "Added by SOLTEZO App", RegistryValueKind.String)
-                appkey.SetValue("Path", tempPathStr.ToString, RegistryValueKind.String)
+                appkey.SetValue("Path", tempPathStr, RegistryValueKind.String)
                 appkey.Close()
                 chkMSA2013.Checked = True
             Catch ex As Exception
@@ -161,7 +161,7 @@ Public Class RegistryKeys
         NumberOfTimesRC = 0
         NewKeyCreated = False
 
-        appkey = Registry.CurrentUser.OpenSubKey(RegistryPath.ToString, True)
+        appkey = Registry.CurrentUser.OpenSubKey(RegistryPath, True)
 
         Try
 
@@ -172,7 +172,7 @@ Public Class RegistryKeys
             For Each subkey As String In subkeys
                 NumberOfTimesRC = NumberOfTimesRC + 1
                 RegistryValue = ""
-                RegKeyName = Registry.CurrentUser.OpenSubKey(RegistryPath.ToString & subkey.ToString, True)
+                RegKeyName = Registry.CurrentUser.OpenSubKey(RegistryPath & subkey, True)
 
                 If Not RegKeyName Is Nothing Then
 
@@ -206,7 +206,7 @@ Public Class RegistryKeys
         If NewKeyCreated = False Then
             Try
                 'After obtaining "NumberOfTimesRC", add a new key to the registry
-                Dim newkey As String = FreeLocationKey(RegistryPath.ToString, NumberOfTimesRC)
+                Dim newkey As String = FreeLocationKey(RegistryPath, NumberOfTimesRC)
                 Registry.CurrentUser.CreateSubKey(newkey).Close()
                 appkey = Registry.CurrentUser.OpenSubKey(newkey, True)
 
@@ -214,7 +214,7 @@ Public Class RegistryKeys
                 appkey.SetValue("AllowSubFolders", 1, RegistryValueKind.DWord)
                 appkey.SetValue("Date", Now.Date().ToString(), RegistryValueKind.String)
                 appkey.SetValue("Description", "Added by SOLTEZO App", RegistryValueKind.String)
-                appkey.SetValue("Path", tempPathStr.ToString, RegistryValueKind.String)
+                appkey.SetValue("Path", tempPathStr, RegistryValueKind.String)
                 appkey.Close()
                 chkMSA2016.Checked = True
             Catch ex As Exception
@@ -229,7 +229,7 @@ Public Class RegistryKeys
         If IntPtr.Size = 8 Then RegistryPath = "SOFTWARE\WOW6432Node\Microsoft\Internet Explorer\Main\FeatureControl\FEATURE_BROWSER_EMULATION\" Else RegistryPath = "SOFTWARE\Microsoft\Internet Explorer\Main\FeatureControl\FEATURE_BROWSER_EMULATION\"
         ' A writable open of a LocalMachine key needs rights to write there. It returns Nothing
         ' when the key is absent, which leads to the "not found" status.
-        appkey = Registry.LocalMachine.OpenSubKey(RegistryPath.ToString, True)
+        appkey = Registry.LocalMachine.OpenSubKey(RegistryPath, True)
         ToolStripStatusLabel1.Text = "Web Browser Registry Opened."
         If Not appkey Is Nothing Then
             ToolStripStatusLabel1.Text = "Web Browser has values."

@@ -11,12 +11,12 @@ Public Class RegistryKeys
         Dim RegistryValue As String = ""
         Dim NumberOfTimesRC As Long = 0
         Dim RegistryPath As String = ""
-        Dim NewKeyCreated As Boolean
+        Dim LocationFound As Boolean
 
         RegistryPath = "SOFTWARE\Microsoft\Office\14.0\Access\Security\Trusted Locations\"
         ' Reset for each version so each version numbers its own locations from zero.
         NumberOfTimesRC = 0
-        NewKeyCreated = False
+        LocationFound = False
 
         ' Returns Nothing when this Office version has no Trusted Locations key. GetSubKeyNames
         ' then throws inside the Try, and the catch leads to creating Location0 with its whole
@@ -50,25 +50,25 @@ Public Class RegistryKeys
                 'already have the registry key information added and exit the loop
                 If tempPathStr = RegistryValue Then
                     chkMSA2010.Checked = True
-                    NewKeyCreated = True
-                    ' Leaving here keeps NewKeyCreated True, which skips the add step below for
+                    LocationFound = True
+                    ' Leaving here keeps LocationFound True, which skips the add step below for
                     ' this version.
                     Exit For
                 Else
                     'If the RegistryValue does not match, continue searching
                     'by incrementing the "NumberOfTimesRC" for the next "Name"
                     'keyword
-                    NewKeyCreated = False
+                    LocationFound = False
                     chkMSA2010.Checked = False
                 End If
             Next
         Catch ex As Exception
             ' Any failure while reading counts as "not found", so the add step still runs with the
             ' count reached so far.
-            NewKeyCreated = False
+            LocationFound = False
         End Try
 
-        If NewKeyCreated = False Then
+        If LocationFound = False Then
             Try
                 'After obtaining "NumberOfTimesRC", add a new key to the registry
                 Dim newkey As String = FreeLocationKey(RegistryPath, NumberOfTimesRC)
@@ -93,7 +93,7 @@ Public Class RegistryKeys
 
         RegistryPath = "SOFTWARE\Microsoft\Office\15.0\Access\Security\Trusted Locations\"
         NumberOfTimesRC = 0
-        NewKeyCreated = False
+        LocationFound = False
 
         appkey = Registry.CurrentUser.OpenSubKey(RegistryPath, True)
 
@@ -123,21 +123,21 @@ Public Class RegistryKeys
                 'already have the registry key information added and exit the loop
                 If tempPathStr = RegistryValue Then
                     chkMSA2013.Checked = True
-                    NewKeyCreated = True
+                    LocationFound = True
                     Exit For
                 Else
                     'If the RegistryValue does not match, continue searching
                     'by incrementing the "NumberOfTimesRC" for the next "Name"
                     'keyword
-                    NewKeyCreated = False
+                    LocationFound = False
                     chkMSA2013.Checked = False
                 End If
             Next
         Catch ex As Exception
-            NewKeyCreated = False
+            LocationFound = False
         End Try
 
-        If NewKeyCreated = False Then
+        If LocationFound = False Then
             Try
                 'After obtaining "NumberOfTimesRC", add a new key to the registry
                 Dim newkey As String = FreeLocationKey(RegistryPath, NumberOfTimesRC)
@@ -159,7 +159,7 @@ Public Class RegistryKeys
 
         RegistryPath = "SOFTWARE\Microsoft\Office\16.0\Access\Security\Trusted Locations\"
         NumberOfTimesRC = 0
-        NewKeyCreated = False
+        LocationFound = False
 
         appkey = Registry.CurrentUser.OpenSubKey(RegistryPath, True)
 
@@ -189,21 +189,21 @@ Public Class RegistryKeys
                 'already have the registry key information added and exit the loop
                 If tempPathStr = RegistryValue Then
                     chkMSA2016.Checked = True
-                    NewKeyCreated = True
+                    LocationFound = True
                     Exit For
                 Else
                     'If the RegistryValue does not match, continue searching
                     'by incrementing the "NumberOfTimesRC" for the next "Name"
                     'keyword
-                    NewKeyCreated = False
+                    LocationFound = False
                     chkMSA2016.Checked = False
                 End If
             Next
         Catch ex As Exception
-            NewKeyCreated = False
+            LocationFound = False
         End Try
 
-        If NewKeyCreated = False Then
+        If LocationFound = False Then
             Try
                 'After obtaining "NumberOfTimesRC", add a new key to the registry
                 Dim newkey As String = FreeLocationKey(RegistryPath, NumberOfTimesRC)

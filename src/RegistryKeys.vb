@@ -22,7 +22,7 @@ Public Class RegistryKeys
         ' then throws inside the Try, and the catch leads to creating Location0 with its whole
         ' parent path.
         Dim appkey As RegistryKey = Registry.CurrentUser.OpenSubKey(RegistryPath, True)
-        Dim RegKeyName As RegistryKey
+        Dim LocationKey As RegistryKey
         Try
 
             'Gets the number of times the "Name" keyword appears in the registry
@@ -34,12 +34,12 @@ Public Class RegistryKeys
                 ' subkeys.Length.
                 NumberOfTimesRC = NumberOfTimesRC + 1
                 RegistryValue = ""
-                RegKeyName = Registry.CurrentUser.OpenSubKey(RegistryPath & subkey, True)
+                LocationKey = Registry.CurrentUser.OpenSubKey(RegistryPath & subkey, True)
 
-                If Not RegKeyName Is Nothing Then
+                If Not LocationKey Is Nothing Then
 
-                    Dim testvalue As Object = RegKeyName.GetValue("Path")
-                    RegKeyName.Close()
+                    Dim testvalue As Object = LocationKey.GetValue("Path")
+                    LocationKey.Close()
 
                     If Not testvalue Is Nothing Then
                         RegistryValue = TryCast(testvalue, String)
@@ -106,12 +106,12 @@ Public Class RegistryKeys
             For Each subkey As String In subkeys
                 NumberOfTimesRC = NumberOfTimesRC + 1
                 RegistryValue = ""
-                RegKeyName = Registry.CurrentUser.OpenSubKey(RegistryPath & subkey, True)
+                LocationKey = Registry.CurrentUser.OpenSubKey(RegistryPath & subkey, True)
 
-                If Not RegKeyName Is Nothing Then
+                If Not LocationKey Is Nothing Then
 
-                    Dim testvalue As Object = RegKeyName.GetValue("Path")
-                    RegKeyName.Close()
+                    Dim testvalue As Object = LocationKey.GetValue("Path")
+                    LocationKey.Close()
 
                     If Not testvalue Is Nothing Then
                         RegistryValue = TryCast(testvalue, String)
@@ -172,12 +172,12 @@ Public Class RegistryKeys
             For Each subkey As String In subkeys
                 NumberOfTimesRC = NumberOfTimesRC + 1
                 RegistryValue = ""
-                RegKeyName = Registry.CurrentUser.OpenSubKey(RegistryPath & subkey, True)
+                LocationKey = Registry.CurrentUser.OpenSubKey(RegistryPath & subkey, True)
 
-                If Not RegKeyName Is Nothing Then
+                If Not LocationKey Is Nothing Then
 
-                    Dim testvalue As Object = RegKeyName.GetValue("Path")
-                    RegKeyName.Close()
+                    Dim testvalue As Object = LocationKey.GetValue("Path")
+                    LocationKey.Close()
 
                     If Not testvalue Is Nothing Then
                         RegistryValue = TryCast(testvalue, String)

@@ -7,7 +7,7 @@ Public Class RegistryKeys
     ''' </summary>
     Private Sub RegistryKeys_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        Dim tempPathStr As String = Application.StartupPath
+        Dim startupPathStr As String = Application.StartupPath
         Dim RegistryValue As String = ""
         Dim NumberOfTimesRC As Long = 0
         Dim RegistryPath As String = ""
@@ -46,9 +46,9 @@ Public Class RegistryKeys
                     End If
                 End If
 
-                'If the RegistryValue matches the tempPathStr value, we know we 
+                'If the RegistryValue matches the startupPathStr value, we know we 
                 'already have the registry key information added and exit the loop
-                If tempPathStr = RegistryValue Then
+                If startupPathStr = RegistryValue Then
                     chkMSA2010.Checked = True
                     LocationFound = True
                     ' Leaving here keeps LocationFound True, which skips the add step below for
@@ -82,7 +82,7 @@ Public Class RegistryKeys
                 ' Written as text, so the date is formatted with the current culture.
                 appkey.SetValue("Date", Now.Date().ToString(), RegistryValueKind.String)
                 appkey.SetValue("Description", "Added by SOLTEZO App", RegistryValueKind.String)
-                appkey.SetValue("Path", tempPathStr, RegistryValueKind.String)
+                appkey.SetValue("Path", startupPathStr, RegistryValueKind.String)
                 appkey.Close()
                 chkMSA2010.Checked = True
             Catch ex As Exception
@@ -119,9 +119,9 @@ Public Class RegistryKeys
                 End If
 
 
-                'If the RegistryValue matches the tempPathStr value, we know we 
+                'If the RegistryValue matches the startupPathStr value, we know we 
                 'already have the registry key information added and exit the loop
-                If tempPathStr = RegistryValue Then
+                If startupPathStr = RegistryValue Then
                     chkMSA2013.Checked = True
                     LocationFound = True
                     Exit For
@@ -148,7 +148,7 @@ Public Class RegistryKeys
                 appkey.SetValue("AllowSubFolders", 1, RegistryValueKind.DWord)
                 appkey.SetValue("Date", Now.Date().ToString(), RegistryValueKind.String)
                 appkey.SetValue("Description", "Added by SOLTEZO App", RegistryValueKind.String)
-                appkey.SetValue("Path", tempPathStr, RegistryValueKind.String)
+                appkey.SetValue("Path", startupPathStr, RegistryValueKind.String)
                 appkey.Close()
                 chkMSA2013.Checked = True
             Catch ex As Exception
@@ -185,9 +185,9 @@ Public Class RegistryKeys
                 End If
 
 
-                'If the RegistryValue matches the tempPathStr value, we know we 
+                'If the RegistryValue matches the startupPathStr value, we know we 
                 'already have the registry key information added and exit the loop
-                If tempPathStr = RegistryValue Then
+                If startupPathStr = RegistryValue Then
                     chkMSA2016.Checked = True
                     LocationFound = True
                     Exit For
@@ -214,7 +214,7 @@ Public Class RegistryKeys
                 appkey.SetValue("AllowSubFolders", 1, RegistryValueKind.DWord)
                 appkey.SetValue("Date", Now.Date().ToString(), RegistryValueKind.String)
                 appkey.SetValue("Description", "Added by SOLTEZO App", RegistryValueKind.String)
-                appkey.SetValue("Path", tempPathStr, RegistryValueKind.String)
+                appkey.SetValue("Path", startupPathStr, RegistryValueKind.String)
                 appkey.Close()
                 chkMSA2016.Checked = True
             Catch ex As Exception
